@@ -86,4 +86,20 @@ Partial Public Class Form1
     Friend WithEvents FileSystemWatcher1 As System.IO.FileSystemWatcher
     Friend WithEvents WeightTimer As System.Windows.Forms.Timer
 
+    Private WithEvents bntStop As System.Windows.Forms.Button
+    Private WithEvents bntStart As System.Windows.Forms.Button
+    Private WithEvents bntSave As System.Windows.Forms.Button
+
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        WebServerAPI.Main()
+        FILE_NAME = My.Settings.csv_directory & "\zallatec.csv"
+        If My.Settings.adminwebcam And My.Settings.camera Then
+            bntStart.Visible = True
+            bntStop.Visible = True
+            bntSave.Visible = True
+            FileSystemWatcher1.Path = My.Settings.csv_directory
+            FileSystemWatcher1.EnableRaisingEvents = True
+        End If
+    End Sub
+
 End Class
