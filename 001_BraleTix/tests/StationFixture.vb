@@ -1,0 +1,92 @@
+Imports System.Net
+Imports System.Threading
+
+''' <summary>
+''' Starts BraleTix once, as its own start does (My.Application with Form1 as the main form), on a
+''' thread of its own, with csv_directory in a fresh folder and the web API on a free port.
+''' </summary>
+Public Class StationFixture
+    Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "braletix-" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly Port As Integer
+    Public Window As BraleTix.Form1
+    Private ReadOnly started As New ManualResetEvent(False)
+
+    Public Sub New()
+        Directory.CreateDirectory(Folder)
+        Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        Port = CType(probe.LocalEndpoint, IPEndPoint).Port
+        probe.Stop()
+        Dim ui As New Thread(AddressOf RunProgram)
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.IsBackground = True
+        ui.Start()
+        If Not started.WaitOne(60000) Then Throw New TimeoutException("BraleTix did not start")
+    End Sub
+
+    Private Sub RunProgram()
+        Dim settings = BraleTix.My.MySettings.Default
+        settings.ipaddress = "127.0.0.1"
+        settings.adminwebcam = False
+        settings.camera = False
+        settings.csv_directory = Folder
+        settings.port = Port.ToString()
+        AddHandler Application.Idle, AddressOf FirstIdle
+        BraleTix.My.MyProject.Application.Run(New String() {})
+    End Sub
+
+    Private Sub FirstIdle(sender As Object, e As EventArgs)
+        RemoveHandler Application.Idle, AddressOf FirstIdle
+        Window = BraleTix.My.MyProject.Forms.Form1
+        started.Set()
+    End Sub
+
+    ''' <summary>Runs f on the program's UI thread and returns what it gives.</summary>
+    Public Function OnUi(Of T)(f As Func(Of T)) As T
+        Return CType(Window.Invoke(f), T)
+    End Function
+
+    Public Sub OnUi(a As Action)
+        Window.Invoke(a)
+    End Sub
+
+    ''' <summary>Waits for a message box to open, closes it and gives its text.</summary>
+    Public Function CloseMessageBox() As String
+        Dim deadline = Date.Now.AddSeconds(20)
+        While Date.Now < deadline
+            Dim text = OnUi(Function()
+                                For Each f As Form In Application.OpenForms
+                                    If f.GetType().Name = "MessageBoxForm" Then
+                                        Dim shown = String.Join(" ", f.Controls.Cast(Of Control)().Select(Function(c) c.Text)) & " " & GetMessage(f)
+                                        f.Close()
+                                        Return shown
+                                    End If
+                                Next
+                                Return Nothing
+                            End Function)
+            If text IsNot Nothing Then Return text
+            Thread.Sleep(50)
+        End While
+        Throw New TimeoutException("no message box")
+    End Function
+
+    Private Shared Function GetMessage(f As Form) As String
+        Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(field Is Nothing, "", CStr(field.GetValue(f)))
+    End Function
+
+    ''' <summary>Waits until the condition, read on the UI thread, holds.</summary>
+    Public Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 10) As Boolean
+        Dim deadline = Date.Now.AddSeconds(seconds)
+        While Date.Now < deadline
+            If OnUi(condition) Then Return True
+            Thread.Sleep(50)
+        End While
+        Return False
+    End Function
+End Class
+
+<CollectionDefinition("station")>
+Public Class StationCollection
+    Implements ICollectionFixture(Of StationFixture)
+End Class

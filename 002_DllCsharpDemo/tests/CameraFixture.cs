@@ -1,0 +1,77 @@
+using System;
+using System.IO;
+using System.Linq;
+using System.Threading;
+using System.Windows.Forms;
+using Xunit;
+
+namespace DllCsharpDemo.Tests
+{
+    /// <summary>
+    /// Starts DllCsharpDemo's Form1 once, as Program does, on a thread of its own, in a fresh
+    /// working folder (its parent takes lwh, trig.pct and camera) beside the camera stand-in.
+    /// </summary>
+    public class CameraFixture
+    {
+        public readonly string Parent = Path.Combine(Path.GetTempPath(), "camera-" + Guid.NewGuid().ToString("N"));
+        public readonly string Work;
+        public Form1 Window;
+        private readonly ManualResetEvent started = new ManualResetEvent(false);
+
+        public CameraFixture()
+        {
+            Work = Path.Combine(Parent, "work");
+            Directory.CreateDirectory(Work);
+            string lib = "PercipioPackageMeasure-Singlemt.dll";
+            File.Copy(Path.Combine(RepoRoot(), "stubs", "lib", lib), Path.Combine(Work, lib));
+            // Left and right edges checked.
+            File.WriteAllText(Path.Combine(Work, "person_stand.txt"), "5");
+            Environment.CurrentDirectory = Work;
+            var ui = new Thread(() =>
+            {
+                Application.Idle += FirstIdle;
+                Application.Run(new Form1());
+            });
+            ui.SetApartmentState(ApartmentState.STA);
+            ui.IsBackground = true;
+            ui.Start();
+            if (!started.WaitOne(60000))
+                throw new TimeoutException("DllCsharpDemo did not start");
+        }
+
+        private void FirstIdle(object sender, EventArgs e)
+        {
+            Application.Idle -= FirstIdle;
+            Window = (Form1)Application.OpenForms[0];
+            started.Set();
+        }
+
+        private static string RepoRoot()
+        {
+            var dir = new DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory);
+            while (!Directory.Exists(Path.Combine(dir.FullName, "stubs")))
+                dir = dir.Parent;
+            return dir.FullName;
+        }
+
+        public T OnUi<T>(Func<T> f)
+        {
+            return (T)Window.Invoke(f);
+        }
+
+        public void OnUi(Action a)
+        {
+            Window.Invoke(a);
+        }
+
+        public T Find<T>(string name) where T : Control
+        {
+            return (T)Window.Controls.Find(name, true).Single();
+        }
+    }
+
+    [CollectionDefinition("camera")]
+    public class CameraCollection : ICollectionFixture<CameraFixture>
+    {
+    }
+}
