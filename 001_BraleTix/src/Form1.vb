@@ -93,6 +93,10 @@ Partial Public Class Form1
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         WebServerAPI.Main()
         FILE_NAME = My.Settings.csv_directory & "\zallatec.csv"
+        saved_tare_lbl.Text = ShowNumber(My.Settings.saved_tare)
+        xcalib = New Dictionary(Of String, String) From {{"cm", My.Settings.xcalib}}
+        ycalib = New Dictionary(Of String, String) From {{"cm", My.Settings.ycalib}}
+        zcalib = New Dictionary(Of String, String) From {{"cm", My.Settings.zcalib}}
         If My.Settings.adminwebcam And My.Settings.camera Then
             bntStart.Visible = True
             bntStop.Visible = True
@@ -100,6 +104,167 @@ Partial Public Class Form1
             FileSystemWatcher1.Path = My.Settings.csv_directory
             FileSystemWatcher1.EnableRaisingEvents = True
         End If
+    End Sub
+
+    ' What the devices sent after their last complete line.
+    Private device_received As String = ""
+    Private scale_received As String = ""
+    ' The weight as the device or the scale gives it, in kg, before the saved zero and the tare.
+    Private raw_weight As Double
+    Private tare As Double
+    ' True while the units menu shows in, lb and ft3.
+    Private imperial_units As Boolean
+
+    Private Sub RunToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RunToolStripMenuItem.Click
+        Try
+            SerialPort1.Open()
+        Catch ex As Exception
+            MsgBox("Can't open " & SerialPort1.PortName & ": " & ex.Message)
+            Return
+        End Try
+        com_StatusLabel.Text = "Com Port: " & SerialPort1.PortName
+        Timer1.Start()
+        Try
+            SerialPort2.Open()
+            com_StatusLabel.Text &= ", " & SerialPort2.PortName
+            WeightTimer.Start()
+        Catch ex As IOException
+            ' No scale on this station: the weight comes with the device's readings.
+        End Try
+        PauseSerialToolStripMenuItem.Enabled = True
+    End Sub
+
+    Private Sub PauseSerialToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PauseSerialToolStripMenuItem.Click
+        PauseSerialToolStripMenuItem.Checked = Not PauseSerialToolStripMenuItem.Checked
+        Timer1.Enabled = Not PauseSerialToolStripMenuItem.Checked
+        WeightTimer.Enabled = Not PauseSerialToolStripMenuItem.Checked And SerialPort2.IsOpen
+    End Sub
+
+    ''' <summary>Splits what has arrived into complete lines; the rest waits in received.</summary>
+    Private Shared Function CompleteLines(ByRef received As String, port As SerialPort) As String()
+        ' Only what has arrived: with nothing there, Mono's ReadExisting waits for data.
+        If port.BytesToRead > 0 Then received &= port.ReadExisting()
+        Dim lines = received.Split(ControlChars.Lf)
+        received = lines(lines.Length - 1)
+        Return lines.Take(lines.Length - 1).Select(Function(l) l.TrimEnd(ControlChars.Cr)).ToArray()
+    End Function
+
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+        Dim rawLog = Application.OpenForms.OfType(Of Admin)().FirstOrDefault()
+        For Each line In CompleteLines(device_received, SerialPort1)
+            serial_data = line
+            serial_data_TextBox.Text = serial_data
+            If rawLog IsNot Nothing AndAlso rawLog.startrawdatalog_CheckBox.Checked Then
+                rawLog.raw_TextBox.AppendText(serial_data & vbCrLf)
+            End If
+        Next
+    End Sub
+
+    Private Sub WeightTimer_Tick(sender As Object, e As EventArgs) Handles WeightTimer.Tick
+        Dim lines = CompleteLines(scale_received, SerialPort2)
+        If lines.Length = 0 Then Return
+        raw_weight = Val(lines(lines.Length - 1))
+        ShowWeight()
+    End Sub
+
+    Private Sub serial_data_TextBox_TextChanged(sender As Object, e As EventArgs) Handles serial_data_TextBox.TextChanged
+        Dim pieces = serial_data_TextBox.Text.Split(","c)
+        If pieces.Length < 4 Then Return
+        xyzw_split = pieces
+        raw_weight = Val(xyzw_split(3))
+        ShowReading()
+    End Sub
+
+    ''' <summary>Shows the last reading less the zero offsets, in the chosen units.</summary>
+    Private Sub ShowReading()
+        If xyzw_split Is Nothing Then Return
+        Dim invariant = Globalization.CultureInfo.InvariantCulture
+        x_textbox.Text = ShowLength(Val(xyzw_split(0)) - Double.Parse(xcalib("cm"), invariant))
+        y_TextBox.Text = ShowLength(Val(xyzw_split(1)) - Double.Parse(ycalib("cm"), invariant))
+        z_TextBox.Text = ShowLength(Val(xyzw_split(2)) - Double.Parse(zcalib("cm"), invariant))
+        ShowWeight()
+    End Sub
+
+    Private Sub ShowWeight()
+        w_TextBox.Text = ShowMass(raw_weight - My.Settings.saved_tare - tare)
+    End Sub
+
+    Private Shared Function ShowNumber(value As Double) As String
+        Return Math.Round(value, 3).ToString(Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    Private Function ShowLength(cm As Double) As String
+        Return ShowNumber(If(imperial_units, cm / 2.54, cm))
+    End Function
+
+    Private Function ShowMass(kg As Double) As String
+        Return ShowNumber(If(imperial_units, kg * 2.20462, kg))
+    End Function
+
+    Private Sub dimensions_TextChanged(sender As Object, e As EventArgs) Handles x_textbox.TextChanged, y_TextBox.TextChanged, z_TextBox.TextChanged
+        Dim length = Val(x_textbox.Text), width = Val(y_TextBox.Text), height = Val(z_TextBox.Text)
+        Dim cube = length * width * height
+        ' cm3 to m3 and L x W x H / 5000 in kg; in3 to ft3 and L x W x H / 166 in lb.
+        vol_textbox.Text = ShowNumber(If(imperial_units, cube / 1728, cube / 1000000))
+        vw = If(imperial_units, cube / 166, cube / 5000)
+        vw_txtbox.Text = ShowNumber(vw)
+        isl_txtbox.Text = ShowNumber(length / isl.Value)
+        isw_txtbox.Text = ShowNumber(width / isw.Value)
+        isz_txtbox.Text = ShowNumber(height / isz.Value)
+    End Sub
+
+    Private Sub w_TextBox_TextChanged(sender As Object, e As EventArgs) Handles w_TextBox.TextChanged
+        Dim weight = Val(w_TextBox.Text)
+        wpi_txtbox.Text = ShowNumber(weight / (isl.Value * isw.Value * isz.Value))
+        If w_per_pcs > 0 Then
+            Count = CInt(Math.Round(weight / w_per_pcs))
+            nr_textbox.Text = Count.ToString()
+        End If
+    End Sub
+
+    Private Sub set_ten_btn_Click(sender As Object, e As EventArgs) Handles set_ten_btn.Click
+        w_per_ten = Val(w_TextBox.Text)
+        w_per_pcs = w_per_ten / 10
+    End Sub
+
+    Private Sub tare_btn_Click(sender As Object, e As EventArgs) Handles tare_btn.Click
+        tare = raw_weight - My.Settings.saved_tare
+        tare_StatusLabel.Text = ShowMass(tare)
+        ShowWeight()
+    End Sub
+
+    Private Sub AutoCalibrationToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AutoCalibrationToolStripMenuItem.Click
+        My.Settings.saved_tare = raw_weight
+        My.Settings.Save()
+        saved_tare_lbl.Text = ShowNumber(My.Settings.saved_tare)
+        ShowWeight()
+    End Sub
+
+    Private Sub AutoCalibrateDimensionsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AutoCalibrateDimensionsToolStripMenuItem.Click
+        If xyzw_split Is Nothing Then Return
+        xcalib("cm") = xyzw_split(0)
+        ycalib("cm") = xyzw_split(1)
+        zcalib("cm") = xyzw_split(2)
+        My.Settings.xcalib = xcalib("cm")
+        My.Settings.ycalib = ycalib("cm")
+        My.Settings.zcalib = zcalib("cm")
+        My.Settings.Save()
+        ShowReading()
+    End Sub
+
+    Private Sub UnitsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UnitsToolStripMenuItem.Click
+        imperial_units = Not imperial_units
+        UnitsToolStripMenuItem.Text = If(imperial_units, "in, lb, ft3", "cm, kg, m3")
+        vol_label.Text = If(imperial_units, "ft3", "m3")
+        tare_StatusLabel.Text = ShowMass(tare)
+        ShowReading()
+    End Sub
+
+    Private Sub DimWeiLoginToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DimWeiLoginToolStripMenuItem.Click
+        ConfigurationToolStripMenuItem.Enabled = True
+        AutoCalibrationToolStripMenuItem.Enabled = True
+        AutoCalibrateDimensionsToolStripMenuItem.Enabled = True
+        UnitsToolStripMenuItem.Enabled = True
     End Sub
 
 End Class

@@ -30,6 +30,12 @@ Public Class StationFixture
         settings.adminwebcam = False
         settings.camera = False
         settings.csv_directory = Folder
+        settings.saved_tare = 0
+        settings.xcalib = "0"
+        settings.ycalib = "0"
+        settings.zcalib = "0"
+        ' The device stand-ins make their ports here, where the program opens COM3 and COM4.
+        Environment.CurrentDirectory = Folder
         settings.port = Port.ToString()
         AddHandler Application.Idle, AddressOf FirstIdle
         BraleTix.My.MyProject.Application.Run(New String() {})
@@ -40,6 +46,35 @@ Public Class StationFixture
         Window = BraleTix.My.MyProject.Forms.Form1
         started.Set()
     End Sub
+
+    Private ReadOnly devices As New Dictionary(Of String, Process)
+
+    ''' <summary>
+    ''' The stand-in device on a port (stubs/serial/device.sh): what is written here reaches the
+    ''' program through the port.
+    ''' </summary>
+    Public Function Device(port As String) As StreamWriter
+        If Not devices.ContainsKey(port) Then
+            Dim script = Path.Combine(RepoRoot(), "stubs", "serial", "device.sh")
+            Dim start As New ProcessStartInfo("bash", script & " " & port) With {
+                .UseShellExecute = False, .RedirectStandardInput = True, .WorkingDirectory = Folder}
+            devices(port) = Process.Start(start)
+            devices(port).StandardInput.AutoFlush = True
+            Dim deadline = Date.Now.AddSeconds(10)
+            While Not File.Exists(Path.Combine(Folder, port)) AndAlso Date.Now < deadline
+                Thread.Sleep(50)
+            End While
+        End If
+        Return devices(port).StandardInput
+    End Function
+
+    Public Shared Function RepoRoot() As String
+        Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While Not Directory.Exists(Path.Combine(dir.FullName, "stubs"))
+            dir = dir.Parent
+        End While
+        Return dir.FullName
+    End Function
 
     ''' <summary>Runs f on the program's UI thread and returns what it gives.</summary>
     Public Function OnUi(Of T)(f As Func(Of T)) As T

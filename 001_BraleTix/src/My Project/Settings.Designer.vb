@@ -113,6 +113,53 @@ Namespace My
                 Me("port") = value
             End Set
         End Property
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("0")>  _
+        Public Property saved_tare() As Double
+            Get
+                Return CType(Me("saved_tare"),Double)
+            End Get
+            Set
+                Me("saved_tare") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("0")>  _
+        Public Property xcalib() As String
+            Get
+                Return CType(Me("xcalib"),String)
+            End Get
+            Set
+                Me("xcalib") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("0")>  _
+        Public Property ycalib() As String
+            Get
+                Return CType(Me("ycalib"),String)
+            End Get
+            Set
+                Me("ycalib") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("0")>  _
+        Public Property zcalib() As String
+            Get
+                Return CType(Me("zcalib"),String)
+            End Get
+            Set
+                Me("zcalib") = value
+            End Set
+        End Property
     End Class
 End Namespace
 
