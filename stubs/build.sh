@@ -6,3 +6,4 @@ mkdir -p "$here/lib"
 # Mono looks the camera library up by the name App.config gives (blank: this default).
 gcc -O2 -Wall -shared -fPIC -o "$here/lib/PercipioPackageMeasure-Singlemt.dll" "$here/camera/standin.c" -lpthread
 gcc -O2 -Wall -shared -fPIC -o "$here/lib/libptyshim.so" "$here/serial/ptyshim.c" -ldl
+gcc -O2 -Wall -shared -fPIC -o "$here/lib/libuser32.so" "$here/user32/user32.c" -lX11

@@ -267,4 +267,49 @@ Partial Public Class Form1
         UnitsToolStripMenuItem.Enabled = True
     End Sub
 
+    Private Sub log_btn_Click(sender As Object, e As EventArgs) Handles log_btn.Click
+        Dim line = String.Join(";", Date.Now.ToString("yyyy-MM-dd HH:mm:ss"), x_textbox.Text, y_TextBox.Text, z_TextBox.Text,
+                               vol_textbox.Text, w_TextBox.Text, vw_txtbox.Text,
+                               user_value1_txtbox.Text, user_value2_txtbox.Text, user_value3_txtbox.Text, user_value4_txtbox.Text,
+                               user_value5_txtbox.Text, user_value6_txtbox.Text, user_value7_txtbox.Text,
+                               isl.Value, isw.Value, isz.Value, wpi_txtbox.Text)
+        Directory.CreateDirectory(My.Settings.csv_directory)
+        File.AppendAllText(FILE_NAME, line & vbCrLf)
+    End Sub
+
+    Private Shared Function AboveZero(text As String) As Boolean
+        Dim value As Double
+        Return Double.TryParse(text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, value) AndAlso value > 0
+    End Function
+
+    Private Sub register_Timer_Tick(sender As Object, e As EventArgs) Handles register_Timer.Tick
+        log_btn.Enabled = AboveZero(x_textbox.Text) And AboveZero(y_TextBox.Text) And AboveZero(z_TextBox.Text) And AboveZero(w_TextBox.Text)
+    End Sub
+
+    Private Sub kbdTimer_Tick(sender As Object, e As EventArgs) Handles kbdTimer.Tick
+        Dim enterDown = (GetAsyncKeyState(Keys.Enter) And &H8000) <> 0
+        If enterDown AndAlso Not buttonPressed AndAlso log_btn.Enabled Then log_btn.PerformClick()
+        buttonPressed = enterDown
+    End Sub
+
+    Private Sub ViewCSVToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ViewCSVToolStripMenuItem.Click
+        View_CSV.Show()
+    End Sub
+
+    Private Sub AdminLoginToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AdminLoginToolStripMenuItem.Click
+        Admin.Show()
+    End Sub
+
+    Private Sub ConfigurationToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ConfigurationToolStripMenuItem.Click
+        configuration.Show()
+    End Sub
+
+    Private Sub oemurlToolStripStatusLabel_Click(sender As Object, e As EventArgs) Handles oemurlToolStripStatusLabel.Click
+        Try
+            Process.Start(oemurlToolStripStatusLabel.Text)
+        Catch ex As Exception
+            MsgBox("Can't open " & oemurlToolStripStatusLabel.Text & ": " & ex.Message)
+        End Try
+    End Sub
+
 End Class
