@@ -312,4 +312,36 @@ Partial Public Class Form1
         End Try
     End Sub
 
+    Private Sub bntStart_Click(sender As Object, e As EventArgs) Handles bntStart.Click
+        VideoDevices = New FilterInfoCollection(FilterCategory.VideoInputDevice)
+        VideoCaptureSource = New VideoCaptureDevice(VideoDevices(0).MonikerString)
+        VideoSourcePlayer1.VideoSource = VideoCaptureSource
+        VideoSourcePlayer1.Start()
+    End Sub
+
+    Private Sub bntStop_Click(sender As Object, e As EventArgs) Handles bntStop.Click
+        VideoSourcePlayer1.Stop()
+    End Sub
+
+    Private Sub bntSave_Click(sender As Object, e As EventArgs) Handles bntSave.Click
+        Using frame = VideoSourcePlayer1.GetCurrentVideoFrame()
+            If frame Is Nothing Then Return
+            img = Date.Now.ToString("yyyyMMdd_HHmmss")
+            frame.Save(Path.Combine(My.Settings.csv_directory, "camera", img & ".jpg"), Imaging.ImageFormat.Jpeg)
+        End Using
+    End Sub
+
+    ''' <summary>The 3D camera program writes L,W,H,name (mm) to lwh after each result.</summary>
+    Private Sub FileSystemWatcher1_Changed(sender As Object, e As FileSystemEventArgs) Handles FileSystemWatcher1.Changed
+        If Date.Now.Subtract(LastTimeFileWatcherEventRaised).TotalSeconds < 1 Then Return
+        Dim lwh = File.ReadAllText(e.FullPath).Trim().Split(","c)
+        ' The writer may not be done yet; its next change brings the whole line.
+        If lwh.Length < 4 Then Return
+        LastTimeFileWatcherEventRaised = Date.Now
+        x_textbox.Text = ShowLength(Val(lwh(0)) / 10)
+        y_TextBox.Text = ShowLength(Val(lwh(1)) / 10)
+        z_TextBox.Text = ShowLength(Val(lwh(2)) / 10)
+        img = lwh(3)
+    End Sub
+
 End Class

@@ -108,13 +108,8 @@ Public Class DeviceTests
         Assert.Equal("0.25", station.OnUi(Function() w.saved_tare_lbl.Text))
         Assert.True(Reading("42,31.5,20.5,5.25", "40 30 20 5"))
 
-        ' A restart: the saved settings are read again and a new main window loads them. Its web
-        ' API can't take the port the running one holds, and says so.
-        BraleTix.My.MySettings.Default.Reload()
-        Dim again = station.OnUi(Function() New BraleTix.Form1())
-        w.BeginInvoke(New Action(AddressOf again.Show))
-        station.CloseMessageBox()
-        Assert.True(station.WaitFor(Function() again.Visible))
+        ' A restart: a new main window loads the saved settings.
+        Dim again = station.LoadAnotherWindow()
         station.OnUi(Sub() again.serial_data_TextBox.Text = "42,31.5,20.5,5.25")
         Assert.Equal("40 30 20 5", station.OnUi(Function() String.Join(" ", again.x_textbox.Text, again.y_TextBox.Text, again.z_TextBox.Text, again.w_TextBox.Text)))
         Assert.Equal("0.25", station.OnUi(Function() again.saved_tare_lbl.Text))

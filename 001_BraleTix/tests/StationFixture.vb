@@ -27,13 +27,14 @@ Public Class StationFixture
     Private Sub RunProgram()
         Dim settings = BraleTix.My.MySettings.Default
         settings.ipaddress = "127.0.0.1"
-        settings.adminwebcam = False
-        settings.camera = False
+        settings.adminwebcam = True
+        settings.camera = True
         settings.csv_directory = Folder
         settings.saved_tare = 0
         settings.xcalib = "0"
         settings.ycalib = "0"
         settings.zcalib = "0"
+        settings.Save()
         ' The device stand-ins make their ports here, where the program opens COM3 and COM4.
         Environment.CurrentDirectory = Folder
         settings.port = Port.ToString()
@@ -108,6 +109,19 @@ Public Class StationFixture
     Private Shared Function GetMessage(f As Form) As String
         Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Return If(field Is Nothing, "", CStr(field.GetValue(f)))
+    End Function
+
+    ''' <summary>
+    ''' Loads a second main window, as a restart would, from the settings now saved. Its web API
+    ''' can't take the port the running one holds, and says so in a message box.
+    ''' </summary>
+    Public Function LoadAnotherWindow() As BraleTix.Form1
+        BraleTix.My.MySettings.Default.Reload()
+        Dim again = OnUi(Function() New BraleTix.Form1())
+        Window.BeginInvoke(New Action(AddressOf again.Show))
+        CloseMessageBox()
+        WaitFor(Function() again.Visible)
+        Return again
     End Function
 
     ''' <summary>Waits until the condition, read on the UI thread, holds.</summary>
