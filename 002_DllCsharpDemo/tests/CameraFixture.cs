@@ -27,6 +27,9 @@ namespace DllCsharpDemo.Tests
             // Left and right edges checked.
             File.WriteAllText(Path.Combine(Work, "person_stand.txt"), "5");
             Environment.CurrentDirectory = Work;
+            Directory.CreateDirectory(Path.Combine(Parent, "camera"));
+            // As the start command gives it /dev/null: the loader's key loop reads no keys.
+            Console.SetIn(TextReader.Null);
             var ui = new Thread(() =>
             {
                 Application.Idle += FirstIdle;
@@ -62,6 +65,41 @@ namespace DllCsharpDemo.Tests
         public void OnUi(Action a)
         {
             Window.Invoke(a);
+        }
+
+        /// <summary>Waits until the condition, read on the UI thread, holds.</summary>
+        public bool WaitFor(Func<bool> condition, int seconds = 10)
+        {
+            var deadline = DateTime.Now.AddSeconds(seconds);
+            while (DateTime.Now < deadline)
+            {
+                if (OnUi(condition))
+                    return true;
+                Thread.Sleep(50);
+            }
+            return false;
+        }
+
+        public void Click(string button)
+        {
+            OnUi(() => Find<Button>(button).PerformClick());
+        }
+
+        /// <summary>Starts the system unless it runs.</summary>
+        public void Started()
+        {
+            if (OnUi(() => Find<Button>("buttonStart").Enabled))
+                Click("buttonStart");
+            WaitFor(() => TyPMLoader.isRunning());
+        }
+
+        /// <summary>The stand-in's scene: the box in mm and its pixel rectangle.</summary>
+        public void Scene(string line)
+        {
+            if (line == null)
+                File.Delete(Path.Combine(Work, "scene.txt"));
+            else
+                File.WriteAllText(Path.Combine(Work, "scene.txt"), line);
         }
 
         public T Find<T>(string name) where T : Control
