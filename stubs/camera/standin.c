@@ -13,6 +13,8 @@
 #define HEIGHT 480
 #define MAX_PROPS 256
 #define MAX_PROP_BYTES 64
+/* The device keeps its properties across starts of the program: here, in the working folder. */
+#define STORE_FILE "standin-properties.bin"
 
 typedef struct { int id, len; unsigned char bytes[MAX_PROP_BYTES]; } Property;
 
@@ -90,6 +92,11 @@ int TYAppWriteProperty(int prop_id, const void *buff, int buflen)
     if (p) {
         p->len = buflen;
         memcpy(p->bytes, buff, buflen);
+        FILE *f = fopen(STORE_FILE, "wb");
+        if (f) {
+            fwrite(props, sizeof(Property), prop_count, f);
+            fclose(f);
+        }
     }
     pthread_mutex_unlock(&lock);
     return p ? 0 : fail(-3, "write property: store full");
@@ -284,7 +291,19 @@ static void *stream(void *arg)
     return NULL;
 }
 
-int TYAppInit(int argc, char **argv) { (void)argc; (void)argv; return 0; }
+int TYAppInit(int argc, char **argv)
+{
+    (void)argc;
+    (void)argv;
+    pthread_mutex_lock(&lock);
+    FILE *f = fopen(STORE_FILE, "rb");
+    if (f) {
+        prop_count = fread(props, sizeof(Property), MAX_PROPS, f);
+        fclose(f);
+    }
+    pthread_mutex_unlock(&lock);
+    return 0;
+}
 
 int TYAppDeinit(void) { return TYAppStop(); }
 
