@@ -27,6 +27,9 @@ Public Class AdminTests
         settings.Reload()
         Assert.True(settings.adminwebcam)
         Assert.True(settings.polish)
+        ' What the save didn't set is kept as it was.
+        Assert.Equal("127.0.0.1", settings.ipaddress)
+        Assert.Equal(station.Folder, settings.csv_directory)
         Assert.True(Directory.Exists(camera))
         Assert.True(station.OnUi(Function()
                                      Dim config = BraleTix.My.MyProject.Forms.configuration

@@ -26,7 +26,6 @@ Public Class StationFixture
 
     Private Sub RunProgram()
         Dim settings = BraleTix.My.MySettings.Default
-        settings.ipaddress = "127.0.0.1"
         settings.adminwebcam = True
         settings.camera = True
         settings.csv_directory = Folder
