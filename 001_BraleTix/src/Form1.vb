@@ -33,8 +33,8 @@ Partial Public Class Form1
     Dim VideoCaptureSource As VideoCaptureDevice
     Dim VideoDevices As FilterInfoCollection
     ''' <summary>
-    ''' Calibration values are kept as strings, so each numeric use must parse them and can fail on
-    ''' malformed text.
+    ''' Calibration values are kept as strings, so each numeric use must parse them; Val takes
+    ''' malformed text as 0.
     ''' </summary>
     Private xcalib As Dictionary(Of String, String)
     Private ycalib As Dictionary(Of String, String)
@@ -93,7 +93,7 @@ Partial Public Class Form1
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         WebServerAPI.Main()
         FILE_NAME = My.Settings.csv_directory & "\zallatec.csv"
-        saved_tare_lbl.Text = ShowNumber(My.Settings.saved_tare)
+        saved_tare_lbl.Text = ShowMass(My.Settings.saved_tare)
         xcalib = New Dictionary(Of String, String) From {{"cm", My.Settings.xcalib}}
         ycalib = New Dictionary(Of String, String) From {{"cm", My.Settings.ycalib}}
         zcalib = New Dictionary(Of String, String) From {{"cm", My.Settings.zcalib}}
@@ -177,11 +177,11 @@ Partial Public Class Form1
 
     ''' <summary>Shows the last reading less the zero offsets, in the chosen units.</summary>
     Private Sub ShowReading()
-        If xyzw_split Is Nothing Then Return
-        Dim invariant = Globalization.CultureInfo.InvariantCulture
-        x_textbox.Text = ShowLength(Val(xyzw_split(0)) - Double.Parse(xcalib("cm"), invariant))
-        y_TextBox.Text = ShowLength(Val(xyzw_split(1)) - Double.Parse(ycalib("cm"), invariant))
-        z_TextBox.Text = ShowLength(Val(xyzw_split(2)) - Double.Parse(zcalib("cm"), invariant))
+        If xyzw_split IsNot Nothing Then
+            x_textbox.Text = ShowLength(Val(xyzw_split(0)) - Val(xcalib("cm")))
+            y_TextBox.Text = ShowLength(Val(xyzw_split(1)) - Val(ycalib("cm")))
+            z_TextBox.Text = ShowLength(Val(xyzw_split(2)) - Val(zcalib("cm")))
+        End If
         ShowWeight()
     End Sub
 
@@ -189,8 +189,8 @@ Partial Public Class Form1
         w_TextBox.Text = ShowMass(raw_weight - My.Settings.saved_tare - tare)
     End Sub
 
-    Private Shared Function ShowNumber(value As Double) As String
-        Return Math.Round(value, 3).ToString(Globalization.CultureInfo.InvariantCulture)
+    Private Shared Function ShowNumber(value As Double, Optional decimals As Integer = 3) As String
+        Return Math.Round(value, decimals).ToString("0.######", Globalization.CultureInfo.InvariantCulture)
     End Function
 
     Private Function ShowLength(cm As Double) As String
@@ -205,7 +205,7 @@ Partial Public Class Form1
         Dim length = Val(x_textbox.Text), width = Val(y_TextBox.Text), height = Val(z_TextBox.Text)
         Dim cube = length * width * height
         ' cm3 to m3 and L x W x H / 5000 in kg; in3 to ft3 and L x W x H / 166 in lb.
-        vol_textbox.Text = ShowNumber(If(imperial_units, cube / 1728, cube / 1000000))
+        vol_textbox.Text = ShowNumber(If(imperial_units, cube / 1728, cube / 1000000), 6)
         vw = If(imperial_units, cube / 166, cube / 5000)
         vw_txtbox.Text = ShowNumber(vw)
         isl_txtbox.Text = ShowNumber(length / isl.Value)
@@ -213,17 +213,22 @@ Partial Public Class Form1
         isz_txtbox.Text = ShowNumber(height / isz.Value)
     End Sub
 
+    ' The weight shown, in kg whatever the units show.
+    Private Function ShownKg() As Double
+        Return If(imperial_units, Val(w_TextBox.Text) / 2.20462, Val(w_TextBox.Text))
+    End Function
+
     Private Sub w_TextBox_TextChanged(sender As Object, e As EventArgs) Handles w_TextBox.TextChanged
         Dim weight = Val(w_TextBox.Text)
         wpi_txtbox.Text = ShowNumber(weight / (isl.Value * isw.Value * isz.Value))
         If w_per_pcs > 0 Then
-            Count = CInt(Math.Round(weight / w_per_pcs))
+            Count = CInt(Math.Round(ShownKg() / w_per_pcs))
             nr_textbox.Text = Count.ToString()
         End If
     End Sub
 
     Private Sub set_ten_btn_Click(sender As Object, e As EventArgs) Handles set_ten_btn.Click
-        w_per_ten = Val(w_TextBox.Text)
+        w_per_ten = ShownKg()
         w_per_pcs = w_per_ten / 10
     End Sub
 
@@ -236,7 +241,7 @@ Partial Public Class Form1
     Private Sub AutoCalibrationToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AutoCalibrationToolStripMenuItem.Click
         My.Settings.saved_tare = raw_weight
         My.Settings.Save()
-        saved_tare_lbl.Text = ShowNumber(My.Settings.saved_tare)
+        saved_tare_lbl.Text = ShowMass(My.Settings.saved_tare)
         ShowWeight()
     End Sub
 
@@ -257,6 +262,7 @@ Partial Public Class Form1
         UnitsToolStripMenuItem.Text = If(imperial_units, "in, lb, ft3", "cm, kg, m3")
         vol_label.Text = If(imperial_units, "ft3", "m3")
         tare_StatusLabel.Text = ShowMass(tare)
+        saved_tare_lbl.Text = ShowMass(My.Settings.saved_tare)
         ShowReading()
     End Sub
 
@@ -291,6 +297,11 @@ Partial Public Class Form1
         If enterDown AndAlso Not buttonPressed AndAlso log_btn.Enabled Then log_btn.PerformClick()
         buttonPressed = enterDown
     End Sub
+
+    ' Enter registers through kbdTimer alone: the focused button or box doesn't take it as well.
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+        Return keyData = Keys.Enter OrElse MyBase.ProcessCmdKey(msg, keyData)
+    End Function
 
     Private Sub ViewCSVToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ViewCSVToolStripMenuItem.Click
         View_CSV.Show()
@@ -341,7 +352,6 @@ Partial Public Class Form1
         x_textbox.Text = ShowLength(Val(lwh(0)) / 10)
         y_TextBox.Text = ShowLength(Val(lwh(1)) / 10)
         z_TextBox.Text = ShowLength(Val(lwh(2)) / 10)
-        img = lwh(3)
     End Sub
 
 End Class

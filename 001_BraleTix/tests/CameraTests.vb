@@ -63,12 +63,23 @@ Public Class CameraTests
         Assert.Equal("45.5 30 12.5", Boxes())
     End Sub
 
+    Private Sub TickCamera(camera As Boolean)
+        station.OnUi(Sub()
+                         Dim config = BraleTix.My.MyProject.Forms.configuration
+                         config.Show()
+                         config.cam_CheckBox.Checked = camera
+                         config.Close()
+                     End Sub)
+    End Sub
+
     <Fact>
-    Public Sub WithTheCameraOffItsButtonsStayHidden()
+    Public Sub WithConfigurationsCameraOffItsButtonsStayHidden()
         Assert.True(station.OnUi(Function() w.Controls.Find("bntStart", True).Single().Visible))
         Dim settings = BraleTix.My.MySettings.Default
-        settings.camera = False
-        settings.Save()
+        TickCamera(True)
+        settings.Reload()
+        Assert.True(settings.camera)
+        TickCamera(False)
         Dim again = station.LoadAnotherWindow()
         Dim shown = station.OnUi(Function() {"bntStart", "bntStop", "bntSave"}.Any(Function(b) again.Controls.Find(b, True).Single().Visible))
         station.OnUi(Sub() again.Close())

@@ -76,6 +76,9 @@ Public Class DeviceTests
                          w.isl.Value = 1
                          w.isz.Value = 1
                      End Sub)
+        ' Small parcels keep their volume: six decimals.
+        Assert.True(Reading("10,5,2,1", "10 5 2 1"))
+        Assert.Equal("0.0001", station.OnUi(Function() w.vol_textbox.Text))
     End Sub
 
     <Fact>
@@ -91,6 +94,14 @@ Public Class DeviceTests
         station.Device("COM4").WriteLine("4.5")
         Assert.True(station.WaitFor(Function() w.w_TextBox.Text = "3"))
         Assert.Equal("30", station.OnUi(Function() w.nr_textbox.Text))
+        ' The count stays when the units show lb.
+        station.OnUi(Sub()
+                         w.DimWeiLoginToolStripMenuItem.PerformClick()
+                         w.UnitsToolStripMenuItem.PerformClick()
+                     End Sub)
+        Assert.Equal("6.614", station.OnUi(Function() w.w_TextBox.Text))
+        Assert.Equal("30", station.OnUi(Function() w.nr_textbox.Text))
+        station.OnUi(Sub() w.UnitsToolStripMenuItem.PerformClick())
         station.Device("COM4").WriteLine("0")
         Assert.True(station.WaitFor(Function() w.w_TextBox.Text = "-1.5"))
         station.OnUi(Sub() w.tare_btn.PerformClick())
@@ -107,6 +118,9 @@ Public Class DeviceTests
                      End Sub)
         Assert.Equal("0.25", station.OnUi(Function() w.saved_tare_lbl.Text))
         Assert.True(Reading("42,31.5,20.5,5.25", "40 30 20 5"))
+        station.OnUi(Sub() w.UnitsToolStripMenuItem.PerformClick())
+        Assert.Equal("0.551", station.OnUi(Function() w.saved_tare_lbl.Text))
+        station.OnUi(Sub() w.UnitsToolStripMenuItem.PerformClick())
 
         ' A restart: a new main window loads the saved settings.
         Dim again = station.LoadAnotherWindow()
@@ -123,13 +137,23 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
+    Public Sub AutoCalibrateDimensionsTakesABadPieceAsZeroAndGoesOn()
+        station.OnUi(Sub() w.DimWeiLoginToolStripMenuItem.PerformClick())
+        Assert.True(Reading("abc,5,2,0", "0 5 2 0"))
+        station.OnUi(Sub() w.AutoCalibrateDimensionsToolStripMenuItem.PerformClick())
+        Assert.True(Reading("10,10,10,1", "10 5 8 1"), Boxes())
+        Assert.True(Reading("0,0,0,0", "0 -5 -2 0"))
+        station.OnUi(Sub() w.AutoCalibrateDimensionsToolStripMenuItem.PerformClick())
+    End Sub
+
+    <Fact>
     Public Sub UnitsSwitchTheValuesShownAndBack()
         station.OnUi(Sub() w.DimWeiLoginToolStripMenuItem.PerformClick())
         Assert.True(Reading("25.4,12.7,2.54,1", "25.4 12.7 2.54 1"))
         station.OnUi(Sub() w.UnitsToolStripMenuItem.PerformClick())
         Assert.Equal("10 5 1 2.205", Boxes())
         Assert.Equal("ft3", station.OnUi(Function() w.vol_label.Text))
-        Assert.Equal("0.029", station.OnUi(Function() w.vol_textbox.Text))
+        Assert.Equal("0.028935", station.OnUi(Function() w.vol_textbox.Text))
         Assert.Equal("0.301", station.OnUi(Function() w.vw_txtbox.Text))
         station.OnUi(Sub() w.UnitsToolStripMenuItem.PerformClick())
         Assert.Equal("25.4 12.7 2.54 1", Boxes())

@@ -60,16 +60,23 @@ Public Class RegisterTests
     End Sub
 
     <Fact>
-    Public Sub EnterHeldDownRegistersOnce()
+    Public Sub OneEnterPressRegistersOnceWhateverHasTheFocus()
         Values("10", "10", "10", "1")
         Assert.True(station.WaitFor(Function() w.log_btn.Enabled))
-        Dim before = Lines().Length
-        Process.Start("xdotool", "keydown Return").WaitForExit()
-        Threading.Thread.Sleep(1000)
-        Process.Start("xdotool", "keyup Return").WaitForExit()
-        Threading.Thread.Sleep(500)
-        Assert.Equal(before + 1, Lines().Length)
-        Assert.StartsWith(Date.Now.ToString("yyyy-MM-dd"), Lines().Last())
+        For Each press In {(w.log_btn, "Return"), (w.tare_btn, "KP_Enter"), (w.user_value1_txtbox, "Return")}
+            station.OnUi(Sub()
+                             w.Activate()
+                             press.Item1.Focus()
+                         End Sub)
+            Dim before = Lines().Length
+            Process.Start("xdotool", "keydown " & press.Item2).WaitForExit()
+            Threading.Thread.Sleep(400)
+            Process.Start("xdotool", "keyup " & press.Item2).WaitForExit()
+            Threading.Thread.Sleep(500)
+            Assert.Equal(before + 1, Lines().Length)
+            Assert.StartsWith(Date.Now.ToString("yyyy-MM-dd"), Lines().Last())
+            Assert.Equal("1", station.OnUi(Function() w.w_TextBox.Text))
+        Next
     End Sub
 
     <Fact>

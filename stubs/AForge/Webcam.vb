@@ -30,11 +30,9 @@ Namespace AForge.Video.DirectShow
     End Class
 
     Public Class FilterInfo
-        Public ReadOnly Property Name As String
         Public ReadOnly Property MonikerString As String
 
-        Public Sub New(name As String, monikerString As String)
-            Me.Name = name
+        Public Sub New(monikerString As String)
             Me.MonikerString = monikerString
         End Sub
     End Class
@@ -45,7 +43,7 @@ Namespace AForge.Video.DirectShow
 
         Public Sub New(category As Guid)
             MyBase.New(If(category = FilterCategory.VideoInputDevice,
-                          {New FilterInfo("Stand-in webcam", "standin:webcam:0")}, New FilterInfo() {}))
+                          {New FilterInfo("standin:webcam:0")}, New FilterInfo() {}))
         End Sub
     End Class
 

@@ -1,6 +1,6 @@
 /* Stand-in for the Windows user32 library: only GetAsyncKeyState, which BraleTix declares. It
  * reports, with the high bit, whether a key is down now, read from the X server's keyboard state,
- * for the keys the program asks about (Enter). */
+ * for the keys the program asks about (Enter: as Windows' VK_RETURN, the main one or the keypad's). */
 #include <X11/Xlib.h>
 #include <X11/keysym.h>
 
@@ -15,6 +15,6 @@ int GetAsyncKeyState(int vKey)
     if (!display && !(display = XOpenDisplay(NULL)))
         return 0;
     XQueryKeymap(display, keys);
-    KeyCode code = XKeysymToKeycode(display, XK_Return);
-    return keys[code / 8] & (1 << (code % 8)) ? 0x8000 : 0;
+    KeyCode code = XKeysymToKeycode(display, XK_Return), keypad = XKeysymToKeycode(display, XK_KP_Enter);
+    return keys[code / 8] & (1 << (code % 8)) || keys[keypad / 8] & (1 << (keypad % 8)) ? 0x8000 : 0;
 }
