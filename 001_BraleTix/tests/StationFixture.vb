@@ -6,10 +6,13 @@ Imports System.Threading
 ''' thread of its own, with csv_directory in a fresh folder and the web API on a free port.
 ''' </summary>
 Public Class StationFixture
+    Implements IDisposable
+
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "braletix-" & Guid.NewGuid().ToString("N"))
     Public ReadOnly Port As Integer
     Public Window As BraleTix.Form1
     Private ReadOnly started As New ManualResetEvent(False)
+    Private ReadOnly ui As New Thread(AddressOf RunProgram)
 
     Public Sub New()
         Directory.CreateDirectory(Folder)
@@ -17,7 +20,6 @@ Public Class StationFixture
         probe.Start()
         Port = CType(probe.LocalEndpoint, IPEndPoint).Port
         probe.Stop()
-        Dim ui As New Thread(AddressOf RunProgram)
         ui.SetApartmentState(ApartmentState.STA)
         ui.IsBackground = True
         ui.Start()
@@ -39,6 +41,17 @@ Public Class StationFixture
         settings.port = Port.ToString()
         AddHandler Application.Idle, AddressOf FirstIdle
         BraleTix.My.MyProject.Application.Run(New String() {})
+    End Sub
+
+    ''' <summary>Ends the devices and the program, and removes the folder.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each stand_in In devices.Values
+            stand_in.StandardInput.Close()
+            stand_in.WaitForExit(10000)
+        Next
+        OnUi(Sub() Window.Close())
+        ui.Join(10000)
+        Directory.Delete(Folder, True)
     End Sub
 
     Private Sub FirstIdle(sender As Object, e As EventArgs)

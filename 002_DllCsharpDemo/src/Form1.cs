@@ -447,8 +447,8 @@ namespace DllCsharpDemo
 					}
 					string filename = prefix;
 					string path=Directory.GetParent(Directory.GetCurrentDirectory()).FullName;
-					string cameraDir = Path.GetFullPath(Path.Combine(path, "camera") + Path.DirectorySeparatorChar);
-					string target = Path.GetFullPath(Path.Combine(path, "camera", filename + ".png"));
+					string cameraDir = Path.GetFullPath(path + "\\camera\\");
+					string target = Path.GetFullPath(path + "\\camera\\"+ filename + ".png");
 					// GetFullPath folds any ".." or rooted prefix. A prefix that would land
 					// outside the camera folder fails this check and is logged instead of saved.
 					if (target.StartsWith(cameraDir, StringComparison.OrdinalIgnoreCase))

@@ -1,9 +1,13 @@
 using System;
 using System.IO;
 using System.Linq;
+using System.Reflection;
 using System.Threading;
 using System.Windows.Forms;
 using Xunit;
+
+// The two programs share the loader's static state: one runs at a time.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
 
 namespace DllCsharpDemo.Tests
 {
@@ -11,12 +15,13 @@ namespace DllCsharpDemo.Tests
     /// Starts DllCsharpDemo's Form1 once, as Program does, on a thread of its own, in a fresh
     /// working folder (its parent takes lwh, trig.pct and camera) beside the camera stand-in.
     /// </summary>
-    public class CameraFixture
+    public class CameraFixture : IDisposable
     {
         public readonly string Parent = Path.Combine(Path.GetTempPath(), "camera-" + Guid.NewGuid().ToString("N"));
         public readonly string Work;
         public Form1 Window;
         private readonly ManualResetEvent started = new ManualResetEvent(false);
+        private readonly Thread ui;
 
         public CameraFixture()
         {
@@ -30,10 +35,13 @@ namespace DllCsharpDemo.Tests
             Directory.CreateDirectory(Path.Combine(Parent, "camera"));
             // As the start command gives it /dev/null: the loader's key loop reads no keys.
             Console.SetIn(TextReader.Null);
-            var ui = new Thread(() =>
+            // A new process: no window of an earlier program is left on the loader's events.
+            foreach (var field in typeof(TyPMLoader).GetFields(BindingFlags.NonPublic | BindingFlags.Static).Where(f => typeof(Delegate).IsAssignableFrom(f.FieldType) && f.Name.EndsWith("Event")))
+                field.SetValue(null, null);
+            ui = new Thread(() =>
             {
                 Application.Idle += FirstIdle;
-                Application.Run(new Form1());
+                Application.Run(Window = new Form1());
             });
             ui.SetApartmentState(ApartmentState.STA);
             ui.IsBackground = true;
@@ -42,10 +50,24 @@ namespace DllCsharpDemo.Tests
                 throw new TimeoutException("DllCsharpDemo did not start");
         }
 
+        /// <summary>Ends the program through Exit, unless a test has, and removes the folders.</summary>
+        public void Dispose()
+        {
+            if (!Window.IsDisposed)
+                Click("buttonExit");
+            ui.Join(10000);
+            Directory.Delete(Parent, true);
+        }
+
+        /// <summary>Waits until Exit has ended Form1's message loop, as it ends the program.</summary>
+        public bool Ended()
+        {
+            return ui.Join(10000);
+        }
+
         private void FirstIdle(object sender, EventArgs e)
         {
             Application.Idle -= FirstIdle;
-            Window = (Form1)Application.OpenForms[0];
             started.Set();
         }
 
@@ -110,6 +132,12 @@ namespace DllCsharpDemo.Tests
 
     [CollectionDefinition("camera")]
     public class CameraCollection : ICollectionFixture<CameraFixture>
+    {
+    }
+
+    /// <summary>A program of its own for the test that ends it.</summary>
+    [CollectionDefinition("exit")]
+    public class ExitCollection : ICollectionFixture<CameraFixture>
     {
     }
 }

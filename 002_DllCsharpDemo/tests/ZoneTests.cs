@@ -3,6 +3,7 @@ using System.Drawing;
 using System.IO;
 using System.Linq;
 using System.Reflection;
+using System.Text.RegularExpressions;
 using System.Threading;
 using System.Windows.Forms;
 using Xunit;
@@ -19,6 +20,8 @@ namespace DllCsharpDemo.Tests
             this.camera = camera;
             camera.Scene("400 300 200 200 150 440 330");
             TyPMLoader.writeBoolProperty((int)PROP_ID.I_PROPERTY_bool_TRIGGER_MODE, false);
+            // A safe zone round the scene's box: its results are taken, not rejected.
+            TyPMLoader.writeRoiRect((int)PmPropertyId.PM_ROI_RECT_SAFE_ZONE, new CvRect { x = 100, y = 100, w = 400, h = 300 });
         }
 
         /// <summary>Presses, drags and releases the left button on the big picture.</summary>
@@ -51,6 +54,18 @@ namespace DllCsharpDemo.Tests
             return camera.OnUi(() => camera.Find<Label>("labelStatus").Text);
         }
 
+        private string[] Log()
+        {
+            return File.ReadAllLines(Path.Combine(camera.Work, "logs.txt"));
+        }
+
+        /// <summary>The counts of the "Remain N images .." lines logged after the first skip lines.</summary>
+        private int[] Remains(int skip)
+        {
+            return Log().Skip(skip).Select(l => Regex.Match(l, @"Remain (\d+) images \.\.$"))
+                .Where(m => m.Success).Select(m => int.Parse(m.Groups[1].Value)).ToArray();
+        }
+
         [Fact]
         public void ASavedZoneReadsBackInCameraPixels()
         {
@@ -69,14 +84,17 @@ namespace DllCsharpDemo.Tests
         {
             camera.Started();
             File.Delete(Path.Combine(camera.Work, "backgroundMask.png"));
+            int logged = Log().Length;
             camera.Click("buttonBgZone");
             Drag(new Point(50, 50), new Point(450, 350));
             camera.Click("buttonBgZone");
             var background = new CvRect { x = 40, y = 40, w = 320, h = 240 };
             Assert.Equal(background, Roi(PmPropertyId.PM_ROI_RECT));
             Assert.Equal(background, Roi(PmPropertyId.PM_ROI_RECT_BG_AREA));
-            Assert.True(camera.WaitFor(() => Status() == "Remain 1 images .."), Status());
-            Assert.True(camera.WaitFor(() => Status() == "Rebuild background successfully"), Status());
+            Assert.True(camera.WaitFor(() => Remains(logged).Contains(0)));
+            int[] remains = Remains(logged);
+            Assert.Equal(Enumerable.Range(0, remains.Length).Reverse(), remains);
+            Assert.True(remains.Length > 1);
             using (var mask = new Bitmap(Path.Combine(camera.Work, "backgroundMask.png")))
             {
                 Assert.Equal(255, mask.GetPixel(100, 100).R);
@@ -103,7 +121,7 @@ namespace DllCsharpDemo.Tests
         public void ASecondTriggerWithinHalfASecondIsDropped()
         {
             camera.Started();
-            Func<int> triggers = () => File.ReadAllLines(Path.Combine(camera.Work, "logs.txt")).Count(l => l.EndsWith("Call TYAppCalcOnce ... "));
+            Func<int> triggers = () => Log().Count(l => l.EndsWith(" Calculate Once.."));
             Thread.Sleep(600);
             int before = triggers();
             camera.Click("buttonMeasure");
@@ -119,12 +137,13 @@ namespace DllCsharpDemo.Tests
         {
             camera.Started();
             Thread.Sleep(600);
+            int logged = Log().Length;
             camera.Click("buttonAutoSearchBg");
             camera.OnUi(() => Mouse(camera.Find<PictureBox>("pictureBox1"), "OnMouseDown", new Point(321, 222)));
             var anchor = new CvAnchor();
             Assert.True(camera.WaitFor(() => TyPMLoader.readCvAnchor((int)PROP_ID.I_PROPERTY_int2_BGG_ANCHOR, ref anchor) && anchor.xAnchor == 321));
             Assert.Equal(222, anchor.yAnchor);
-            Assert.True(camera.WaitFor(() => Status() == "Rebuild background successfully"), Status());
+            Assert.True(camera.WaitFor(() => Remains(logged).Contains(0)));
             bool extract = false;
             Assert.True(TyPMLoader.readBoolProperty((int)PROP_ID.I_PROPERTY_bool_EXTRACT_BG, ref extract) && extract);
 
