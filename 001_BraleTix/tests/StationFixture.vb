@@ -130,9 +130,12 @@ Public Class StationFixture
     Public Function LoadAnotherWindow() As BraleTix.Form1
         BraleTix.My.MySettings.Default.Reload()
         Dim again = OnUi(Function() New BraleTix.Form1())
+        ' Added after Form1's own handler, this one tells that Form1_Load has ended.
+        Dim loaded As New ManualResetEvent(False)
+        AddHandler again.Load, Sub() loaded.Set()
         Window.BeginInvoke(New Action(AddressOf again.Show))
         CloseMessageBox()
-        WaitFor(Function() again.Visible)
+        loaded.WaitOne(10000)
         Return again
     End Function
 
