@@ -55,7 +55,7 @@ namespace DllCsharpDemo.Tests
         {
             if (!Window.IsDisposed)
                 Click("buttonExit");
-            ui.Join(10000);
+            Ended();
             Directory.Delete(Parent, true);
         }
 
