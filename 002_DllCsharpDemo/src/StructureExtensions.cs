@@ -44,7 +44,7 @@ namespace DllCsharpDemo
             byte[] rawdatas = new byte[rawsize];
 
             IntPtr buffer = Marshal.AllocHGlobal(rawsize);
-            Marshal.StructureToPtr(obj, buffer, true);
+            Marshal.StructureToPtr(obj, buffer, false);
             Marshal.Copy(buffer, rawdatas, 0, rawsize);
             Marshal.FreeHGlobal(buffer);
 

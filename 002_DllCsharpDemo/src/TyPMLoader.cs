@@ -508,9 +508,11 @@ namespace DllCsharpDemo
                 return structPtr;
 
             }
-            finally
+            catch
             {
+                // On success the caller owns the block and frees it with FreeHGlobal.
                 Marshal.FreeHGlobal(structPtr);
+                throw;
             }
         }
 
@@ -958,6 +960,7 @@ namespace DllCsharpDemo
                 if (status != 0)
                 {
                     Logs.WriteLogs("WARNING", string.Format("TYAppStop error : {0}", status));
+                    mPmEvent.Set();
                     return;
                 }
 
@@ -1178,6 +1181,7 @@ namespace DllCsharpDemo
             if (status != 0)
             {
                 Logs.WriteLogs("WARNING", string.Format("TYAppStop error : {0}", status));
+                mPmEvent.Set();
                 return;
             }
 
@@ -1202,6 +1206,7 @@ namespace DllCsharpDemo
             if (status != 0)
             {
                 Logs.WriteLogs("WARNING", string.Format("TYAppWriteProperty " + "I_PROPERTY_bool_GRAB_SETUPPER error : {0}", status));
+                mPmEvent.Set();
                 return;
             }
 
@@ -1417,6 +1422,8 @@ namespace DllCsharpDemo
             pargv[3] = StringToByteArray("-log2file");
             // A failed init is only logged, and later native calls run regardless.
             int res = TyPMLoader.TYAppInit(4, pargv);
+            foreach (IntPtr arg in pargv)
+                Marshal.FreeCoTaskMem(arg);
             if (res != 0)
             {
                 Logs.WriteLogs("WARNING", string.Format("TYAppInit error : {0}", res));
