@@ -65,7 +65,6 @@ namespace DllCsharpDemo
 
         private void UpdateDepthEvent_Callback(byte[] dpthBytes)
         {
-            labelStatus.Visible = false;
             UpdateDepth(dpthBytes);
         }
         private void UpdateDepth(byte[] dpthBytes)
@@ -78,6 +77,7 @@ namespace DllCsharpDemo
             }
             else
             {
+                labelStatus.Visible = false;
                 Image img = byteToImage(dpthBytes);
                 showDepthImage(img);
             }
@@ -85,7 +85,6 @@ namespace DllCsharpDemo
 
         private void UpdateStatusMessage_Callback(string msg)
         {
-            labelStatus.Visible = true;
             UpdateStatusMessage(msg);
         }
         private void UpdateStatusMessage(string msg)
@@ -96,6 +95,7 @@ namespace DllCsharpDemo
             }
             else
             {
+                labelStatus.Visible = true;
                 labelStatus.Text = msg;
                 labelStatus.Location = new Point(20, pictureBox1.Height - 10 - 20);
                 // Every status message is logged at WARNING level.
@@ -113,6 +113,8 @@ namespace DllCsharpDemo
                 Graphics g_debug = CreateGraphics();
                 g_debug.PageUnit = GraphicsUnit.Millimeter;
                 SizeF sizeLogDebug = g_debug.MeasureString(logDebugString, fontLogDebug);
+                g_debug.Dispose();
+                fontLogDebug.Dispose();
 
                 labelStatus.Text = logDebugString;
                 labelStatus.Location = new Point(pictureBox1.Width / 2 - (int)(sizeLogDebug.Width * 2), pictureBox1.Height / 2 - (int)(sizeLogDebug.Height * 2));
@@ -144,6 +146,8 @@ namespace DllCsharpDemo
                 Graphics g_debug = CreateGraphics();
                 g_debug.PageUnit = GraphicsUnit.Millimeter;
                 SizeF sizeLogDebug = g_debug.MeasureString(logDebugString, fontLogDebug);
+                g_debug.Dispose();
+                fontLogDebug.Dispose();
 
                 labelStatus.Visible = true;
                 labelStatus.Text = logDebugString;
@@ -204,7 +208,11 @@ namespace DllCsharpDemo
 
         private void showDepthImage(Image img)
         {
+            Image shown = pictureBox1.Image;
             pictureBox1.Image = img;
+            // The frame shown before is released, but not the image restored at Stop Debug.
+            if (shown != null && shown != originalImage)
+                shown.Dispose();
             // Recomputed for every frame, since the frame size and the box size can change.
             calculatePicRatio(img, pictureBox1, ref depthPicRatio);
             paintDepth(img);
@@ -216,6 +224,7 @@ namespace DllCsharpDemo
             if (img != null)
             {
                 Graphics graph = Graphics.FromImage(img);
+                graph.Dispose();
             }
         }
 
@@ -246,6 +255,8 @@ namespace DllCsharpDemo
         {
             // Called on close whether or not debugging was started.
             TyPMLoader.unloadInstall();
+            TyPMLoader.UpdateStatusEvent -= new UpdateStatusMessageDelegate(UpdateStatusMessage_Callback);
+            TyPMLoader.UpdateDepthEvent -= new UpdateDepthDelegate(UpdateDepthEvent_Callback);
         }
     }
 }

@@ -1400,6 +1400,7 @@ namespace DllCsharpDemo
             this.textBoxSaveMaxFilesCount.Name = "textBoxSaveMaxFilesCount";
             this.textBoxSaveMaxFilesCount.Size = new System.Drawing.Size(81, 20);
             this.textBoxSaveMaxFilesCount.TabIndex = 22;
+            this.textBoxSaveMaxFilesCount.TextChanged += new System.EventHandler(this.textBoxSaveMaxFilesCount_TextChanged);
             // 
             // label16
             // 

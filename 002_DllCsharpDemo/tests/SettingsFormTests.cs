@@ -52,6 +52,8 @@ namespace DllCsharpDemo.Tests
             form = Open<FormSetting>("buttonConfigure");
             Assert.Equal("4", camera.OnUi(() => Find<TextBox>(form, "textBoxBgCount").Text));
             camera.OnUi(() => Find<TextBox>(form, "textBoxBgCount").Text = "3");
+            camera.OnUi(() => Find<TextBox>(form, "textBoxSaveMaxFilesCount").Text = "25");
+            Assert.Equal(25, Int(0x30000109));
             camera.OnUi(() => form.Close());
         }
 
@@ -107,8 +109,14 @@ namespace DllCsharpDemo.Tests
             Assert.True(TyPMLoader.readFloatProperty(805503233, ref coef));
             Assert.Equal(0.25f, coef);
 
+            // The frames come on the loader thread: each touch of a control must be made on the UI
+            // thread.
+            Control.CheckForIllegalCrossThreadCalls = true;
             camera.OnUi(() => Find<Button>(form, "buttonStartDebug").PerformClick());
             Assert.True(camera.WaitFor(() => Find<PictureBox>(form, "pictureBox1").Image.Width == 640));
+            var frame = camera.OnUi(() => Find<PictureBox>(form, "pictureBox1").Image);
+            Assert.True(camera.WaitFor(() => Find<PictureBox>(form, "pictureBox1").Image != frame));
+            Assert.Throws<System.ArgumentException>(() => frame.Width);
             Assert.False(Bool((int)PROP_ID.I_PROPERTY_bool_TRIGGER_MODE));
             Assert.False(Bool((int)PROP_ID.I_PROPERTY_bool_RGBD_REGISTER));
 
@@ -120,6 +128,16 @@ namespace DllCsharpDemo.Tests
             camera.OnUi(() => form.Close());
             TyPMLoader.writeBoolProperty((int)PROP_ID.I_PROPERTY_bool_TRIGGER_MODE, false);
             TyPMLoader.writeBoolProperty((int)PROP_ID.I_PROPERTY_bool_RGBD_REGISTER, false);
+
+            // Closed while debugging: the system starts after it and measures.
+            form = Open<FormInstallCamera>("button1");
+            camera.OnUi(() => Find<Button>(form, "buttonStartDebug").PerformClick());
+            Assert.True(camera.WaitFor(() => Find<PictureBox>(form, "pictureBox1").Image.Width == 640));
+            camera.OnUi(() => form.Close());
+            Control.CheckForIllegalCrossThreadCalls = false;
+            camera.OnUi(() => camera.Find<Label>("labelResults").Text = "");
+            camera.Started();
+            Assert.True(camera.WaitFor(() => camera.Find<Label>("labelResults").Text.StartsWith("L:")));
         }
     }
 }
