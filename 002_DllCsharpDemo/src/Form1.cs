@@ -92,6 +92,8 @@ namespace DllCsharpDemo
 			TyPMLoader.UpdateDepthEvent -= new UpdateDepthDelegate(UpdateDepthEvent_Callback);
 			TyPMLoader.UpdatePMEvent -= new UpdatePMDelegate(UpdatePMEvent_Callback);
 			TyPMLoader.ResetBgImageOverEvent -= new ResetBgImageOverDelegate(ResetBgImageOver_Callback);
+			TyPMLoader.ShowPopupMessageEvent -= new ShowPopupMessageDelegate(ShowPopupMessageEvent_Callback);
+			TyPMLoader.HidePopupMessageEvent -= new HidePopupMessageDelegate(HidePopupMessageEvent_Callback);
 
 			buttonStart.Text = "Start System";
 			buttonStart.Enabled = true;
@@ -419,7 +421,11 @@ namespace DllCsharpDemo
             else
                 pictureBox = pictureBox2;
 
+			Image shown = pictureBox.Image;
 			pictureBox.Image = img;
+			// The frame shown before is released, but not the image restored at Stop.
+			if (shown != null && shown != originalImage)
+				shown.Dispose();
 			calculatePicRatio(img, pictureBox, out colorPicRatio);
 			lock (lockAllData)
 			{
@@ -441,9 +447,8 @@ namespace DllCsharpDemo
 						gg.Clear(Color.Transparent);
 						// The image is drawn at its own size, centered on a canvas the size of
 						// pictureBox1. An image larger than the box gets negative offsets and is
-						// cropped on every side. pictureBox1 holds the color frame only while
-						// picSwitch is even.
-						gg.DrawImage(pictureBox1.Image, (bmp.Width - pictureBox1.Image.Width) / 2, (bmp.Height - pictureBox1.Image.Height) / 2);
+						// cropped on every side.
+						gg.DrawImage(img, (bmp.Width - img.Width) / 2, (bmp.Height - img.Height) / 2);
 					}
 					string filename = prefix;
 					string path=Directory.GetParent(Directory.GetCurrentDirectory()).FullName;
@@ -475,7 +480,10 @@ namespace DllCsharpDemo
             else
                 pictureBox = pictureBox1;
 
+            Image shown = pictureBox.Image;
             pictureBox.Image = img;
+            if (shown != null && shown != originalImage)
+                shown.Dispose();
             calculatePicRatio(img, pictureBox, out depthPicRatio);
             lock (lockAllData)
             {
@@ -542,6 +550,7 @@ namespace DllCsharpDemo
 				SizeF stY = g.MeasureString(pmY, fo);
 				string pmZ = pmAllData.boxSize.sizeZ.ToString();
 				SizeF stZ = g.MeasureString(pmZ, fo);
+				g.Dispose(); p.Dispose(); gp.Dispose(); fo.Dispose(); brushRed.Dispose();
 			}
 		}
 
@@ -573,6 +582,7 @@ namespace DllCsharpDemo
 				SizeF stY = g.MeasureString(pmY, fo);
 				string pmZ = pmAllData.boxSize.sizeZ.ToString();
 				SizeF stZ = g.MeasureString(pmZ, fo);
+				g.Dispose(); p.Dispose(); gp.Dispose(); fo.Dispose(); brushRed.Dispose();
 			}
 		}
 		double distance(PointF p1, PointF p2)
@@ -671,7 +681,11 @@ namespace DllCsharpDemo
 				// Scaled to pictureBox1's current size, so after a resize the overlay keeps the
 				// old size until the next reload. The path is relative to the working directory.
 				// Without the file, any earlier mask stays. White is turned yellow for display.
-				this.mask_bg = ResizeBitmap(System.Drawing.Image.FromFile("backgroundMask.png"), pictureBox1.Width, pictureBox1.Height);
+				Bitmap old = this.mask_bg;
+				using (Image file = System.Drawing.Image.FromFile("backgroundMask.png"))
+					this.mask_bg = ResizeBitmap(file, pictureBox1.Width, pictureBox1.Height);
+				if (old != null)
+					old.Dispose();
 				ReplaceColor(ref mask_bg, Color.White, Color.Yellow);
 			}
 		}
@@ -1000,18 +1014,21 @@ namespace DllCsharpDemo
 
             if (saferect.Width > 0 && saferect.Height > 0)
             {
-                e.Graphics.DrawRectangle(new Pen(Color.Red, 1), saferect);
+                using (Pen pen = new Pen(Color.Red, 1))
+                    e.Graphics.DrawRectangle(pen, saferect);
             }
             if (bgrect.Width > 0 && bgrect.Height > 0)
             {
-                e.Graphics.DrawRectangle(new Pen(Color.Blue, 1), bgrect);
+                using (Pen pen = new Pen(Color.Blue, 1))
+                    e.Graphics.DrawRectangle(pen, bgrect);
             }
             
             // Drawn only when both coordinates are positive, the same check applied to the stored
             // anchor at load. The circle is 21 pixels across, centered on the point.
             if (select_point.X > 0 && select_point.Y > 0)
             {
-                e.Graphics.DrawEllipse(new Pen(Color.Yellow, 2), new Rectangle(new Point(select_point.X - 10, select_point.Y - 10), new Size(21, 21)));
+                using (Pen pen = new Pen(Color.Yellow, 2))
+                    e.Graphics.DrawEllipse(pen, new Rectangle(new Point(select_point.X - 10, select_point.Y - 10), new Size(21, 21)));
             }
             if (mask_bg != null)
             {
@@ -1023,6 +1040,7 @@ namespace DllCsharpDemo
                 imageAttributes.SetColorMatrix(matrix);
 
                 e.Graphics.DrawImage(mask_bg, new Rectangle(0, 0, pictureBox1.Width, pictureBox1.Height), 0, 0, pictureBox1.Width, pictureBox1.Height, GraphicsUnit.Pixel, imageAttributes);
+                imageAttributes.Dispose();
             }
         }
 
@@ -1057,7 +1075,16 @@ namespace DllCsharpDemo
             // Gives the writer of trig.pct a moment to finish before the file is read.
             Thread.Sleep(50);
             String path = Directory.GetParent(Directory.GetCurrentDirectory()).FullName;
-            string[] lines = System.IO.File.ReadAllLines(path+"\\trig.pct");
+            string[] lines;
+            try
+            {
+                lines = System.IO.File.ReadAllLines(path+"\\trig.pct");
+            }
+            catch (IOException)
+            {
+                // No trig.pct, or its writer still holds it: its own change comes later.
+                return;
+            }
             if (lines.Length == 0)
                 return;
             if (lines[0].Contains("trigger"))

@@ -106,6 +106,17 @@ namespace DllCsharpDemo.Tests
             string saved = Path.Combine(camera.Parent, "camera", "box42.png");
             Assert.True(camera.WaitFor(() => File.Exists(saved)));
 
+            // With the pictures switched, the colour frame is still the one saved.
+            camera.Click("buttonSwitch");
+            Thread.Sleep(600);
+            File.WriteAllText(trig, "box43\n");
+            saved = Path.Combine(camera.Parent, "camera", "box43.png");
+            Assert.True(camera.WaitFor(() => File.Exists(saved)));
+            camera.Click("buttonSwitch");
+            Thread.Sleep(300);
+            using (var png = new Bitmap(saved))
+                Assert.Equal(Color.FromArgb(181, 137, 84), png.GetPixel((png.Width - 640) / 2 + 325, (png.Height - 480) / 2 + 240));
+
             Thread.Sleep(600);
             File.WriteAllText(trig, "../escape\n");
             Assert.True(camera.WaitFor(() => File.ReadAllText(Path.Combine(camera.Work, "logs.txt")).Contains("Image name outside camera folder: ../escape")));
