@@ -56,11 +56,12 @@ namespace DllCsharpDemo
         }
 
         public static bool readAutoSearchBgConfiguration() {
-            // Stays "0" when the file cannot be read, so the setting defaults to off.
+            // Stays "0" when the file cannot be read, and an empty file reads as "0" too, so the
+            // setting defaults to off.
             String content = "0";
             FileOperation.Read("auto_search_bg.txt", ref content);
             // Only an integer is accepted; any nonzero value means on.
-            return Convert.ToBoolean(int.Parse(content));
+            return Convert.ToBoolean(int.Parse(content ?? "0"));
         }
 
         public static void writeAutoSearchBgConfiguration(bool autoflag) {
