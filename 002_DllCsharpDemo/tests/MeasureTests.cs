@@ -113,7 +113,6 @@ namespace DllCsharpDemo.Tests
             saved = Path.Combine(camera.Parent, "camera", "box43.png");
             Assert.True(camera.WaitFor(() => File.Exists(saved)));
             camera.Click("buttonSwitch");
-            Thread.Sleep(300);
             using (var png = new Bitmap(saved))
                 Assert.Equal(Color.FromArgb(181, 137, 84), png.GetPixel((png.Width - 640) / 2 + 325, (png.Height - 480) / 2 + 240));
 
