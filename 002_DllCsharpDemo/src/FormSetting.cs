@@ -108,7 +108,7 @@ namespace DllCsharpDemo
             int workMode = 0;
             // Work mode items carry prefixes 1 and 2, not 0 and 1. A device value outside those
             // leaves the combo without a selection.
-            if (TyPMLoader.readInt32Property(0x20000102, ref workMode))
+            if (TyPMLoader.readInt32Property((int)PROP_ID.I_PROPERTY_enum_WORK_MODE, ref workMode))
             {
                 // The loop does not stop at the first match. If two items carry the same value,
                 // the last one is selected. If no item matches the device value, nothing is
@@ -126,7 +126,7 @@ namespace DllCsharpDemo
             }
 
             bool trigger = false;
-            if (TyPMLoader.readBoolProperty(0x20010108, ref trigger))
+            if (TyPMLoader.readBoolProperty((int)PROP_ID.I_PROPERTY_bool_TRIGGER_MODE, ref trigger))
             {
                 for (int i = 0; i < comboBoxTriggerMode.Items.Count; ++i)
                 {
@@ -139,7 +139,7 @@ namespace DllCsharpDemo
                 }
             }
             bool RGBDRegister = false;
-            if (TyPMLoader.readBoolProperty(0x2001010B, ref RGBDRegister))
+            if (TyPMLoader.readBoolProperty((int)PROP_ID.I_PROPERTY_bool_RGBD_REGISTER, ref RGBDRegister))
             {
                 for (int i = 0; i < comboBoxRGBRegisterd.Items.Count; ++i)
                 {
@@ -302,7 +302,7 @@ namespace DllCsharpDemo
             }
 
             int bgcount = 1;
-            if (TyPMLoader.readInt32Property(0x30040102, ref bgcount))
+            if (TyPMLoader.readInt32Property((int)PROP_ID.I_PROPERTY_int32_BGG_NUM, ref bgcount))
             {
                 textBoxBgCount.Text = bgcount.ToString();
             }
@@ -407,7 +407,7 @@ namespace DllCsharpDemo
 
             string temp = comboBoxWorkMode.SelectedItem.ToString().Trim();
             int workMode = int.Parse(temp.Substring(0, temp.IndexOf(':')));
-            bool ret = TyPMLoader.writeInt32Property(0x20000102, workMode);
+            bool ret = TyPMLoader.writeInt32Property((int)PROP_ID.I_PROPERTY_enum_WORK_MODE, workMode);
             Logs.WriteLogs("INFO", string.Format("Write work mode value = {0}, result = {1}", workMode, ret));
         }
 
@@ -418,7 +418,7 @@ namespace DllCsharpDemo
             string temp = comboBoxTriggerMode.SelectedItem.ToString().Trim();
             int strBoolTgr = int.Parse(temp.Substring(0, temp.IndexOf(':')));
             bool trigger = strBoolTgr == 0 ? false : true;
-            bool ret = TyPMLoader.writeBoolProperty(0x20010108, trigger);
+            bool ret = TyPMLoader.writeBoolProperty((int)PROP_ID.I_PROPERTY_bool_TRIGGER_MODE, trigger);
             Logs.WriteLogs("INFO", string.Format("Write trigger mode value = {0}, ret = {1}", trigger, ret));
         }
 
@@ -473,7 +473,7 @@ namespace DllCsharpDemo
             string temp = comboBoxRGBRegisterd.SelectedItem.ToString().Trim();
             int strBoolFlag = int.Parse(temp.Substring(0, temp.IndexOf(':')));
             bool flag = strBoolFlag == 0 ? false : true;
-            bool ret = TyPMLoader.writeBoolProperty(0x2001010B, flag);
+            bool ret = TyPMLoader.writeBoolProperty((int)PROP_ID.I_PROPERTY_bool_RGBD_REGISTER, flag);
             Logs.WriteLogs("INFO", string.Format("Write rgbd register mode value = {0}, ret = {1}", flag, ret));
         }
 
@@ -652,7 +652,7 @@ namespace DllCsharpDemo
                     Logs.WriteLogs("INFO", string.Format("max bg count valid range= [1, 5], but {0} is out", bgcount));
                     return;
                 }
-                bool ret = TyPMLoader.writeInt32Property(0x30040102, bgcount);
+                bool ret = TyPMLoader.writeInt32Property((int)PROP_ID.I_PROPERTY_int32_BGG_NUM, bgcount);
                 Logs.WriteLogs("INFO", string.Format("Write max bg count value = {0}, result = {1}", bgcount, ret));
             }
             catch (Exception ex)

@@ -46,7 +46,7 @@ namespace DllCsharpDemo.Tests
         {
             var form = Open<FormSetting>("buttonConfigure");
             camera.OnUi(() => Find<TextBox>(form, "textBoxBgCount").Text = "4");
-            Assert.Equal(4, Int(0x30040102));
+            Assert.Equal(4, Int((int)PROP_ID.I_PROPERTY_int32_BGG_NUM));
             camera.OnUi(() => form.Close());
 
             form = Open<FormSetting>("buttonConfigure");
@@ -64,7 +64,7 @@ namespace DllCsharpDemo.Tests
             camera.OnUi(() => Find<TextBox>(form, "textBoxBgCount").Text = "2");
             camera.OnUi(() => Find<TextBox>(form, "textBoxBgCount").Text = "9");
             camera.OnUi(() => form.Close());
-            Assert.Equal(2, Int(0x30040102));
+            Assert.Equal(2, Int((int)PROP_ID.I_PROPERTY_int32_BGG_NUM));
             Assert.Contains("max bg count valid range= [1, 5], but 9 is out", File.ReadAllText(Path.Combine(camera.Work, "logs.txt")));
         }
 
