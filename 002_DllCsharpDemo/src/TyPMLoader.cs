@@ -255,7 +255,6 @@ namespace DllCsharpDemo
                         gdata.color_data = new byte[imgh.size];
                     else if (!(gdata.color_data.Length == imgh.size))
                         Array.Resize(ref gdata.color_data, imgh.size);
-                    int len = Marshal.SizeOf(imgh);
 
                     result = IntPtr.Add(result, Marshal.SizeOf(imgh));
                     Marshal.Copy(result, gdata.color_data, 0, imgh.size);
