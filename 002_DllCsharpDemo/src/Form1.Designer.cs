@@ -45,7 +45,7 @@ namespace DllCsharpDemo
             this.checkBoxUp = new System.Windows.Forms.CheckBox();
             this.checkBoxDown = new System.Windows.Forms.CheckBox();
             this.checkBoxRight = new System.Windows.Forms.CheckBox();
-            this.button1 = new System.Windows.Forms.Button();
+            this.buttonInstallCamera = new System.Windows.Forms.Button();
             this.buttonBgZone = new System.Windows.Forms.Button();
             this.buttonAutoSearchBg = new System.Windows.Forms.Button();
             this.pictureBox3 = new System.Windows.Forms.PictureBox();
@@ -172,12 +172,12 @@ namespace DllCsharpDemo
             this.checkBoxRight.UseVisualStyleBackColor = true;
             this.checkBoxRight.CheckedChanged += new System.EventHandler(this.checkBoxLeft_CheckedChanged);
             // 
-            // button1
+            // buttonInstallCamera
             // 
-            resources.ApplyResources(this.button1, "button1");
-            this.button1.Name = "button1";
-            this.button1.UseVisualStyleBackColor = true;
-            this.button1.Click += new System.EventHandler(this.button1_Click);
+            resources.ApplyResources(this.buttonInstallCamera, "buttonInstallCamera");
+            this.buttonInstallCamera.Name = "buttonInstallCamera";
+            this.buttonInstallCamera.UseVisualStyleBackColor = true;
+            this.buttonInstallCamera.Click += new System.EventHandler(this.buttonInstallCamera_Click);
             // 
             // buttonBgZone
             // 
@@ -224,7 +224,7 @@ namespace DllCsharpDemo
             this.Controls.Add(this.pictureBox3);
             this.Controls.Add(this.buttonAutoSearchBg);
             this.Controls.Add(this.buttonBgZone);
-            this.Controls.Add(this.button1);
+            this.Controls.Add(this.buttonInstallCamera);
             this.Controls.Add(this.checkBoxDown);
             this.Controls.Add(this.checkBoxRight);
             this.Controls.Add(this.checkBoxUp);
@@ -271,7 +271,7 @@ namespace DllCsharpDemo
         private System.Windows.Forms.CheckBox checkBoxUp;
         private System.Windows.Forms.CheckBox checkBoxDown;
         private System.Windows.Forms.CheckBox checkBoxRight;
-        private System.Windows.Forms.Button button1;
+        private System.Windows.Forms.Button buttonInstallCamera;
         private System.Windows.Forms.Button buttonBgZone;
         private System.Windows.Forms.Button buttonAutoSearchBg;
         private System.Windows.Forms.PictureBox pictureBox3;

@@ -933,8 +933,8 @@ namespace DllCsharpDemo
 
 		private void buttonConfigure_Click(object sender, EventArgs e)
 		{
-			FormSetting from = new FormSetting();
-			from.Show();
+			FormSetting form = new FormSetting();
+			form.Show();
 		}
 
 		private void checkBoxLeft_CheckedChanged(object sender, EventArgs e)
@@ -975,7 +975,7 @@ namespace DllCsharpDemo
 			writePersonStandPositionConfig();
 		}
 
-		private void button1_Click(object sender, EventArgs e)
+		private void buttonInstallCamera_Click(object sender, EventArgs e)
 		{
 			FormInstallCamera form = new FormInstallCamera();
 			form.Show();

@@ -101,7 +101,7 @@ namespace DllCsharpDemo.Tests
             TyPMLoader.writeBoolProperty((int)PROP_ID.I_PROPERTY_bool_TRIGGER_MODE, true);
             TyPMLoader.writeBoolProperty((int)PROP_ID.I_PROPERTY_bool_RGBD_REGISTER, true);
 
-            var form = Open<FormInstallCamera>("button1");
+            var form = Open<FormInstallCamera>("buttonInstallCamera");
             Assert.Equal(0.5f.ToString(), camera.OnUi(() => Find<TextBox>(form, "textBoxSetupWCoef").Text));
             camera.OnUi(() => Find<TextBox>(form, "textBoxSetupWCoef").Text = 0.25f.ToString());
             camera.OnUi(() => Find<TextBox>(form, "textBoxSetupWCoef").Text = "1.5");
@@ -130,7 +130,7 @@ namespace DllCsharpDemo.Tests
             TyPMLoader.writeBoolProperty((int)PROP_ID.I_PROPERTY_bool_RGBD_REGISTER, false);
 
             // Closed while debugging: the system starts after it and measures.
-            form = Open<FormInstallCamera>("button1");
+            form = Open<FormInstallCamera>("buttonInstallCamera");
             camera.OnUi(() => Find<Button>(form, "buttonStartDebug").PerformClick());
             Assert.True(camera.WaitFor(() => Find<PictureBox>(form, "pictureBox1").Image.Width == 640));
             camera.OnUi(() => form.Close());
