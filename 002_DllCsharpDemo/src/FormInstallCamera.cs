@@ -48,12 +48,12 @@ namespace DllCsharpDemo
             TyPMLoader.initPM();
             float conf2d = 0.1f;
             // If the read fails, the text box is left unchanged.
-            if (TyPMLoader.readFloatProperty(805503233, ref conf2d))
+            if (TyPMLoader.readFloatProperty(0x30030101, ref conf2d))
             {
                 textBoxSetupWCoef.Text = conf2d.ToString();
             }
             float conf3d = 0.1f;
-            if (TyPMLoader.readFloatProperty(805503234, ref conf3d))
+            if (TyPMLoader.readFloatProperty(0x30030102, ref conf3d))
             {
                 textBoxSetupHCoef.Text = conf3d.ToString();
             }
@@ -176,7 +176,7 @@ namespace DllCsharpDemo
                 }
                 // Writes on every change that parses. With '.' as the decimal separator, typing
                 // "0.25" rejects "0" and "0.", then writes 0.2 and 0.25.
-                bool br = TyPMLoader.writeFloatProperty(805503233, setupwcoef);
+                bool br = TyPMLoader.writeFloatProperty(0x30030101, setupwcoef);
                 Logs.WriteLogs("INFO", string.Format("Write setupper wcoef value = {0}, result = {1}", setupwcoef, br));
             }
             catch (Exception ex)
@@ -197,7 +197,7 @@ namespace DllCsharpDemo
                     Logs.WriteLogs("INFO", string.Format("setupper h coef valid range= (0, 1], but {0} is out", setuphcoef));
                     return;
                 }
-                bool br = TyPMLoader.writeFloatProperty(805503234, setuphcoef);
+                bool br = TyPMLoader.writeFloatProperty(0x30030102, setuphcoef);
                 Logs.WriteLogs("INFO", string.Format("Write setupper hcoef value = {0}, result = {1}", setuphcoef, br));
             }
             catch (Exception ex)

@@ -964,7 +964,7 @@ namespace DllCsharpDemo
                 val = 0;
             else
                 val = 1;
-            bool ret = TyPMLoader.writeFloatProperty(805568855, val);
+            bool ret = TyPMLoader.writeFloatProperty(0x30040157, val);
             Logs.WriteLogs("INFO", string.Format("Write draw irreg height coef value = {0}, result = {1}", val, ret));
         }
 

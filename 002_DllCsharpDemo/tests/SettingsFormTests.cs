@@ -97,7 +97,7 @@ namespace DllCsharpDemo.Tests
                 if (camera.Find<Button>("buttonStop").Enabled && TyPMLoader.isRunning())
                     camera.Find<Button>("buttonStop").PerformClick();
             });
-            TyPMLoader.writeFloatProperty(805503233, 0.5f);
+            TyPMLoader.writeFloatProperty(0x30030101, 0.5f);
             TyPMLoader.writeBoolProperty((int)PROP_ID.I_PROPERTY_bool_TRIGGER_MODE, true);
             TyPMLoader.writeBoolProperty((int)PROP_ID.I_PROPERTY_bool_RGBD_REGISTER, true);
 
@@ -106,7 +106,7 @@ namespace DllCsharpDemo.Tests
             camera.OnUi(() => Find<TextBox>(form, "textBoxSetupWCoef").Text = 0.25f.ToString());
             camera.OnUi(() => Find<TextBox>(form, "textBoxSetupWCoef").Text = "1.5");
             float coef = 0;
-            Assert.True(TyPMLoader.readFloatProperty(805503233, ref coef));
+            Assert.True(TyPMLoader.readFloatProperty(0x30030101, ref coef));
             Assert.Equal(0.25f, coef);
 
             // The frames come on the loader thread: each touch of a control must be made on the UI
