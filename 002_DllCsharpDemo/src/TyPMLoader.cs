@@ -122,7 +122,7 @@ namespace DllCsharpDemo
             return path.Equals("") ? "PercipioPackageMeasure-Singlemt.dll" : path;
         }
         /// Marshal string to Intptr
-        public static IntPtr StringToByteArray(string s)
+        public static IntPtr StringToIntptr(string s)
         {
             IntPtr intPtr = new IntPtr();
 
@@ -1413,12 +1413,12 @@ namespace DllCsharpDemo
             // argv follows the C convention: argv[0] is the program name, left empty here. "-logL"
             // "2" selects info logging, and "-log2file" sends the log to a file.
             IntPtr[] pargv = new IntPtr[4];
-            pargv[0] = StringToByteArray("");
+            pargv[0] = StringToIntptr("");
             //-logL+level 0=none;1=error;2=info
             //-log2file
-            pargv[1] = StringToByteArray("-logL");
-            pargv[2] = StringToByteArray("2");
-            pargv[3] = StringToByteArray("-log2file");
+            pargv[1] = StringToIntptr("-logL");
+            pargv[2] = StringToIntptr("2");
+            pargv[3] = StringToIntptr("-log2file");
             // A failed init is only logged, and later native calls run regardless.
             int res = TyPMLoader.TYAppInit(4, pargv);
             foreach (IntPtr arg in pargv)
